@@ -1,5 +1,5 @@
 <%@ Page Language="VB" MasterPageFile="~/Laundry/LaundyHome.master" AutoEventWireup="false"
-    CodeFile="UniformRequestList.aspx.vb" Inherits="Laundry_UniformRequestList" Title=""
+    CodeBehind="UniformRequestList.aspx.vb" Inherits="Laundry_UniformRequestList" Title=""
     EnableEventValidation="false" Culture="en-GB"  %>
 
 <asp:Content ID="UniformRequestHead" ContentPlaceHolderID="head" runat="Server">

@@ -261,7 +261,7 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
                         nameDepart = nameDepart + "<span style='cursor:default;' title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(3))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(2))) + "</span>, "
                         DepartCode = _dtNew.Rows(j)(2)
                     End If
-                    If Not nameEmployee.Contains(HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(5)))) Then
+                    If Not nameEmployee.Contains(HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4)))) Then
                         nameEmployee = nameEmployee + "<span style='cursor:default;'  title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(4))) + "</span>, "
                     End If
                 Next
