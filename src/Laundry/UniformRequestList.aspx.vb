@@ -204,9 +204,9 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
             End If
             ' These run in the browser after the postback. They empty the name box and put focus
             ' there for the newly chosen requester type.
-            _genFun.RunScript(Me, "$(ContentPlaceHolder1_txtHRHODSearch).val('');", False)
-            _genFun.RunScript(Me, "$(ContentPlaceHolder1_txtHRHODSearch).focus();", False)
-            _genFun.RunScript(Me, "$(ContentPlaceHolder1_txtHRHODSearch).click();", False)
+            _genFun.RunScript(Me, "$('#" & txtHRHODSearch.ClientID & "').val('');", False)
+            _genFun.RunScript(Me, "$('#" & txtHRHODSearch.ClientID & "').focus();", False)
+            _genFun.RunScript(Me, "$('#" & txtHRHODSearch.ClientID & "').click();", False)
         Catch ex As Exception
             Dim _general As New GenFunction
             _general.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
