@@ -80,8 +80,11 @@
                                                                     <td style="width: 12%;">
                                                                         Document
                                                                     </td>
-                                                                    <td style="width: 13%;">
+                                                                    <td style="width: 13%;" colspan="2">
                                                                         Request By
+                                                                    </td>
+                                                                    <td>
+                                                                        Departments
                                                                     </td>
                                                                     <td style="width: 6%;">
                                                                         No. of Employees
@@ -101,7 +104,6 @@
                                                                     <td style="width: 6%;">
                                                                     </td>
                                                                 </tr>
-                                                            </table>
                                                         </HeaderTemplate>
                                                         <ItemTemplate>
                                                             <tr class="TableData">
