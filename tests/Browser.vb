@@ -55,6 +55,13 @@ Public Class Browser
         Return Regex.Matches(Html, "EditUniformRequests\('(\d+)'\)").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
+    ''' <summary>The cells of the listed row of this document, their markup trimmed.</summary>
+    Public Function Cells(ByVal docNo As String) As String()
+        Dim rowEnd As Integer = Html.IndexOf("EditUniformRequests('" & docNo & "')")
+        Dim rowStart As Integer = Html.LastIndexOf("<tr class=""TableData"">", rowEnd)
+        Return Regex.Matches(Html.Substring(rowStart, rowEnd - rowStart), "<td[^>]*>([\s\S]*?)</td>").Select(Function(m) m.Groups(1).Value.Trim()).ToArray()
+    End Function
+
     Private Sub Take(ByVal resp As HttpResponseMessage)
         Url = resp.RequestMessage.RequestUri
         Html = resp.Content.ReadAsStringAsync().Result

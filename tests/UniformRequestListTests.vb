@@ -25,12 +25,13 @@ Public Class UniformRequestListTests
         Assert.Equal(Day(0), b.Input("txtTOdate"))
         Assert.Equal({"1", "2", "3"}, b.Docs())
         Assert.Equal({"1", "2", "3"}, {b.Text("divHr"), b.Text("divHod"), b.Text("divtotReq")})
-        Dim row1 As String = b.Html.Substring(b.Html.IndexOf("TableData"), b.Html.IndexOf("EditUniformRequests('1')") - b.Html.IndexOf("TableData"))
-        Assert.Contains(">Anita Thomas<", row1)
-        Assert.Contains(">ICU</span>, <span style='cursor:default;' title='Operation Theatre'>OT</span> ....[2 No(s)]", row1)
+        Dim row1 As String() = b.Cells("1")
+        Assert.Equal({"1", "1", "HR"}, row1.Take(3))
+        Assert.Contains(">Anita Thomas<", row1(3))
+        Assert.StartsWith("<span style='cursor:default;' title='Intensive Care Unit'>ICU</span>, <span style='cursor:default;' title='Operation Theatre'>OT</span> ....[2 No(s)]", row1(4))
         ' Rahul Menon has two uniform types on this request and counts once among its three employees.
-        Assert.Contains(">Rahul Menon</span>, <span style='cursor:default;'  title='Joseph Mathew'>Joseph Mathew</span>....[3 No(s)]", row1)
-        Assert.Matches("\s2\s*</td>\s*<td[^>]*>\s*8\s*</td>\s*<td[^>]*>\s*" & Regex.Escape(Day(2)) & "\s*</td>\s*<td[^>]*>\s*" & Regex.Escape(Day(1)), row1)
+        Assert.EndsWith(">Rahul Menon</span>, <span style='cursor:default;'  title='Joseph Mathew'>Joseph Mathew</span>....[3 No(s)]", row1(5))
+        Assert.Equal({"2", "8", Day(2), Day(1)}, row1.Skip(6).Take(4))
         Assert.Contains(">ICU</span> [1 No(s)]", b.Html)
         Assert.DoesNotContain("No Data Found !", b.Html)
     End Sub

@@ -76,6 +76,21 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return Convert.ToString(dt.Rows(0)(0))
         End Function
 
+        ''' <summary>Stores new quantities, by line no, on the lines of one uniform request, all or none.</summary>
+        Public Sub SaveUniformRequestQuantities(ByVal docNo As String, ByVal quantities As Dictionary(Of Integer, Integer))
+            Using con As SqliteConnection = Connect(), tran As SqliteTransaction = con.BeginTransaction(),
+                cmd As New SqliteCommand("UPDATE UniformRequestLine SET Quantity = @Quantity WHERE DocNo = @DocNo AND LineNo = @LineNo", con, tran)
+                For Each line As KeyValuePair(Of Integer, Integer) In quantities
+                    cmd.Parameters.Clear()
+                    cmd.Parameters.AddWithValue("@Quantity", line.Value)
+                    cmd.Parameters.AddWithValue("@DocNo", docNo)
+                    cmd.Parameters.AddWithValue("@LineNo", line.Key)
+                    cmd.ExecuteNonQuery()
+                Next
+                tran.Commit()
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
