@@ -255,13 +255,12 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
 
                 Dim j As Integer
                 For j = 0 To _dtNew.Rows.Count - 1
-                    ' A repeat is skipped when its encoded text already appears anywhere in the
-                    ' HTML built so far, a substring match.
-                    If Not nameDepart.Contains(HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(2)))) Then
+                    ' A repeat is skipped when its encoded text is already the whole text of a span.
+                    If Not nameDepart.Contains(">" & HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(2))) & "</span>") Then
                         nameDepart = nameDepart + "<span style='cursor:default;' title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(3))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(2))) + "</span>, "
                         DepartCode = _dtNew.Rows(j)(2)
                     End If
-                    If Not nameEmployee.Contains(HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4)))) Then
+                    If Not nameEmployee.Contains(">" & HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4))) & "</span>") Then
                         nameEmployee = nameEmployee + "<span style='cursor:default;'  title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(4))) + "</span>, "
                     End If
                 Next
