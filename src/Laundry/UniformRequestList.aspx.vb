@@ -39,7 +39,7 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
                 txtTOdate.Value = _genFun.GetDateString(Now.Date, "dd/MM/yyyy")
                 ' The configured back-day count is negated to step backwards, e.g. 7 on 10/05
                 ' gives a From date of 03/05.
-                Dim n As Integer = New Cylaza.Mediware.CAS.Domain.LaundryBLL().GetLaundryQueryBackdays(Trim(Session("HoCode")).ToString)
+                Dim n As Integer = _LaundryBLL.GetLaundryQueryBackdays(Trim(Session("HoCode")))
                 n = -1 * n
                 txtFRMdate.Value = _genFun.GetDateString(Now.Date.AddDays(n), "dd/MM/yyyy")
                 hidFrmDate.Value = txtFRMdate.Value
