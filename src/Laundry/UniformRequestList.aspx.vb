@@ -220,7 +220,7 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
     ''' </summary>
     Function combineDeptEmployee(ByRef _dt As DataTable) As DataTable
         Dim dt As DataTable = New DataTable
-        Dim dt1 As DataTable = New DataTable
+        Dim dt1 As DataTable
         dt.Columns.Add("DocNo")
         dt.Columns.Add("HRHOD")
         dt.Columns.Add("HRHODname")
@@ -232,8 +232,7 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
         dt.Columns.Add("EntryDate")
 
         Dim dr As DataRow
-        Dim dv As New DataView
-        dv = _dt.DefaultView
+        Dim dv As DataView = _dt.DefaultView
         ' Setting the sort on DefaultView also changes the caller's table view, since _dt is that
         ' table.
         dv.Sort = "DocNo ASC"
@@ -250,7 +249,6 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
             _dtNew = _LaundryBLL.GetDtlsSearchResult_withDepAlias(Trim(dt1.Rows(i)("DocNo")), "uniformRequestHRHOD", DateTime.MinValue, DateTime.MinValue)
             Dim nameDepart As String = ""
             Dim nameEmployee As String = ""
-            Dim DepartCode As Object
             If _dtNew.Rows.Count > 0 Then
 
                 Dim j As Integer
@@ -258,7 +256,6 @@ Partial Class Laundry_UniformRequestList : Inherits System.Web.UI.Page
                     ' A repeat is skipped when its encoded text is already the whole text of a span.
                     If Not nameDepart.Contains(">" & HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(2))) & "</span>") Then
                         nameDepart = nameDepart + "<span style='cursor:default;' title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(3))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(2))) + "</span>, "
-                        DepartCode = _dtNew.Rows(j)(2)
                     End If
                     If Not nameEmployee.Contains(">" & HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4))) & "</span>") Then
                         nameEmployee = nameEmployee + "<span style='cursor:default;'  title='" + HttpUtility.HtmlEncode(Trim(_dtNew.Rows(j)(4))) & "'>" + HttpUtility.HtmlEncode(Convert.ToString(_dtNew.Rows(j)(4))) + "</span>, "
